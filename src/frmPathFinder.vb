@@ -1,0 +1,20 @@
+Imports System.ComponentModel
+Public Class frmPathFinder
+  Inherits System.Windows.Forms.Form
+
+  Public Sub New()
+    MyBase.New()
+
+    'This call is required by the Windows Form Designer.
+    InitializeComponent()
+
+    'Add any initialization after the InitializeComponent() call
+
+  End Sub
+
+  Private Sub frmPathFinder_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+                                                                                Handles MyBase.KeyPress
+    ' Character 27 is Escape, so pressing Escape closes the popup.
+    If e.KeyChar = ChrW(27) Then Close()
+  End Sub
+End Class
