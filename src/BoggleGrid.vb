@@ -39,6 +39,11 @@ Public Class BoggleGrid
         End Get
     End Property
 
+    'The text shown on a tile: the letter in upper case
+    Public Function ViewTile(ByVal Row As Integer, ByVal Col As Integer) As String
+        Return UCase(mLetters(Row, Col))
+    End Function
+
     'Fires an update and generates a new grid when Size is altered
     Public Property Size() As Integer
         Get

@@ -336,6 +336,8 @@ Public Class Scores
 
 
 End Class
+Public Delegate Sub ScoreEventHandler(ByVal sender As Object, ByVal e As ScoresEventArgs)
+
 #Region "ScoresEventArgs class"
 ''' <summary>
 ''' Row is the 1-based rank passed by SaveScore.

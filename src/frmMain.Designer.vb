@@ -106,9 +106,9 @@ Partial Class frmMain
         Me.lblTimeLeft.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblTimeLeft.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.lblTimeLeft.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblTimeLeft.Location = New System.Drawing.Point(0, 365)
+        Me.lblTimeLeft.Location = New System.Drawing.Point(0, 363)
         Me.lblTimeLeft.Name = "lblTimeLeft"
-        Me.lblTimeLeft.Size = New System.Drawing.Size(442, 30)
+        Me.lblTimeLeft.Size = New System.Drawing.Size(442, 32)
         Me.lblTimeLeft.TabIndex = 1
         '
         'tbMain

@@ -904,6 +904,11 @@ Public Class frmMain
     End Sub
 #End Region
 
+    'Opens a topic of the help file, e.g. "bogg0001.htm"
+    Public Sub ShowHelp(ByVal Topic As String)
+        Help.ShowHelp(Me, HelpProvider1.HelpNamespace, Topic)
+    End Sub
+
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
         Help.ShowHelp(Me, HelpProvider1.HelpNamespace)
     End Sub

@@ -1,0 +1,101 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's forms as a player would: reads and calls their private members, and
+''' answers the modal dialogs they open. Every form lives on one thread, as Windows Forms under
+''' Mono wants.
+''' </summary>
+Public Module Helpers
+    Public ReadOnly AppPath As String = AppFolder()
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Private Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private UIThread As Threading.Thread
+
+    ' The program's folder ends in a separator when it starts on its own, and its code relies on
+    ' that; the test runner's domain gives it without one.
+    Private Function AppFolder() As String
+        Dim Setup As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Flags).GetValue(AppDomain.CurrentDomain)
+        If Not Setup.ApplicationBase.EndsWith("/") Then Setup.ApplicationBase &= "/"
+        Return AppDomain.CurrentDomain.BaseDirectory
+    End Function
+
+    Public Function Field(ByVal Target As Object, ByVal Name As String) As Object
+        Return Target.GetType.GetField(Name, Flags).GetValue(Target)
+    End Function
+
+    Public Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
+        Target.GetType.GetField(Name, Flags).SetValue(Target, Value)
+    End Sub
+
+    Public Function Invoke(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Try
+            Return Target.GetType.GetMethod(Name, Flags).Invoke(Target, Args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs a test's body on the thread that holds every form, and rethrows what it throws.
+    ''' </summary>
+    Public Sub OnUI(ByVal Body As Action)
+        If UIThread Is Nothing Then
+            Assert.EndsWith("/", AppPath)
+            UIThread = New Threading.Thread(Sub()
+                                                For Each Item As Action In Work.GetConsumingEnumerable
+                                                    Item()
+                                                Next
+                                            End Sub)
+            UIThread.IsBackground = True
+            UIThread.SetApartmentState(Threading.ApartmentState.STA)
+            UIThread.Start()
+        End If
+        Dim Failure As Exception = Nothing
+        Dim Done As New Threading.ManualResetEventSlim
+        Work.Add(Sub()
+                     Try
+                         Body()
+                     Catch ex As Exception
+                         Failure = ex
+                     End Try
+                     Done.Set()
+                 End Sub)
+        Done.Wait()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Action, answering each modal form it opens with Answer, and returns the texts of
+    ''' the message boxes shown meanwhile.
+    ''' </summary>
+    Public Function WithDialogs(ByVal Action As Action, ByVal Answer As Action(Of Form)) As List(Of String)
+        Dim Shown As New List(Of String)
+        Dim Seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim Watch As New Timer With {.Interval = 200}
+        AddHandler Watch.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If Not Seen.Contains(f) AndAlso f.Visible AndAlso f.Modal Then
+                                           Seen.Add(f)
+                                           If f.GetType.Name = "MessageBoxForm" Then Shown.Add(CStr(Field(f, "msgbox_text")))
+                                           Answer(f)
+                                       End If
+                                   Next
+                               End Sub
+        Watch.Start()
+        Try
+            Action()
+        Finally
+            Watch.Stop()
+        End Try
+        Return Shown
+    End Function
+
+    Public Function NewMain() As frmMain
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+End Module
