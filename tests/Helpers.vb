@@ -42,7 +42,6 @@ Public Module Helpers
     ''' </summary>
     Public Sub OnUI(ByVal Body As Action)
         If UIThread Is Nothing Then
-            Assert.EndsWith("/", AppPath)
             UIThread = New Threading.Thread(Sub()
                                                 For Each Item As Action In Work.GetConsumingEnumerable
                                                     Item()
@@ -99,3 +98,56 @@ Public Module Helpers
         Return f
     End Function
 End Module
+
+Public Module Data
+    ''' <summary>
+    ''' Empties the test folder's own copy of the database.
+    ''' </summary>
+    Public Sub ResetDatabase()
+        Using Conx As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & AppPath & "Boggle.mdb"), Cmd As Mono.Data.Sqlite.SqliteCommand = Conx.CreateCommand
+            Conx.Open()
+            Cmd.CommandText = "DELETE FROM Users; DELETE FROM Games"
+            Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Query(ByVal Sql As String) As DataTable
+        Dim Table As New DataTable
+        Using Conx As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & AppPath & "Boggle.mdb"), _
+              Adapter As New Mono.Data.Sqlite.SqliteDataAdapter(Sql, Conx)
+            Adapter.Fill(Table)
+        End Using
+        Return Table
+    End Function
+
+    ' The program's own OleDbConnection, named late as System.Data has one of the same name.
+    Public Function Connection() As Object
+        Dim Conx As Object = Activator.CreateInstance(GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbConnection"))
+        Conx.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & AppPath & "Boggle.mdb"
+        Return Conx
+    End Function
+
+    ''' <summary>
+    ''' A grid whose letters are given row by row, e.g. {"gina", "qqqq", ...}.
+    ''' </summary>
+    Public Function GridOf(ByVal ParamArray Rows() As String) As BoggleGrid
+        Dim Grid As New BoggleGrid("letters.txt", Rows.Length)
+        Dim Letters(Rows.Length, Rows.Length) As Char
+        For r As Integer = 1 To Rows.Length
+            For c As Integer = 1 To Rows.Length
+                Letters(r, c) = Rows(r - 1)(c - 1)
+            Next
+        Next
+        SetField(Grid, "mLetters", Letters)
+        Return Grid
+    End Function
+End Module
+
+''' <summary>
+''' Each test class inherits this, so that the program's folder is set before any test runs.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Protected Sub New()
+        Assert.EndsWith("/", AppPath)
+    End Sub
+End Class

@@ -1,0 +1,51 @@
+Public Class GridTests
+    Inherits ProgramTest
+    <Fact>
+    Public Sub TraceWordFollowsNeighboursWithoutReusingATile()
+        Dim Grid As BoggleGrid = GridOf("gina", "qqqq", "qqqq", "qqqq")
+        Dim Path() As BoggleGrid.TilePos = Grid.TraceWord("gin")
+        Assert.Equal(3, UBound(Path))
+        Assert.Equal({1, 1, 1, 2, 1, 3}, {Path(1).X, Path(1).Y, Path(2).X, Path(2).Y, Path(3).X, Path(3).Y})
+        ' The tile of the first g cannot be used again for the last letter.
+        Assert.Equal("Word not on grid", Assert.ThrowsAny(Of Exception)(Function() Grid.TraceWord("ging")).Message)
+        Assert.Equal("z not on grid", Assert.ThrowsAny(Of Exception)(Function() Grid.TraceWord("zag")).Message)
+    End Sub
+
+    <Fact>
+    Public Sub TraceWordGoesDiagonallyAndBacktracks()
+        ' The first a next to t leads nowhere; the path must come back and take the other one.
+        Dim Grid As BoggleGrid = GridOf("tax", "aqq", "rqq")
+        Dim Path() As BoggleGrid.TilePos = Grid.TraceWord("tar")
+        Assert.Equal({2, 1, 3, 1}, {Path(2).X, Path(2).Y, Path(3).X, Path(3).Y})
+    End Sub
+End Class
+
+Public Class DictionaryTests
+    Inherits ProgramTest
+    <Fact>
+    Public Sub CheckKeepsToTheLengthRangeAndPlausibleWords()
+        Dim Dict As New Dictionary("wordlist.txt", 6, 3)
+        Assert.True(Dict.Check("cat"))
+        Assert.False(Dict.Check("at"))          ' shorter than the range
+        Assert.False(Dict.Check("cattle" & "s")) ' longer than the range
+        Assert.False(Dict.Check("queue"))       ' in the file, but four vowels in a row
+        Assert.False(Dict.Check("qzx"))
+        Assert.True(Dict.PlausibleWord("tree"))
+        Assert.False(Dict.PlausibleWord("angst"))
+    End Sub
+End Class
+
+Public Class PlayerProfileTests
+    Inherits ProgramTest
+    <Fact>
+    Public Sub AddOnceAndRemoveTheLastLeavesBoggler()
+        ResetDatabase()
+        Dim Players As New PlayerProfiles(Connection())
+        Assert.True(Players.AddNew("Ann"))
+        Assert.False(Players.AddNew("ann"))
+        Assert.Equal(1, Query("SELECT * FROM Users").Rows.Count)
+        Players.Remove("Ann")
+        Assert.Equal({Nothing, "Boggler"}, Players.ListAll)
+        Assert.Equal("Boggler", Query("SELECT UserName FROM Users").Rows(0)(0))
+    End Sub
+End Class
