@@ -293,8 +293,9 @@ Public Class BoggleGrid
 
     'USE to generate a new random Seed number
     Private Sub GenerateSeed()
-        ' Ticks are 100 ns units, so dividing by 10,000,000 gives whole seconds. Grids generated
-        ' within the same second share a seed. CInt rounds the quotient.
+        ' Ticks are 100 ns units, so dividing by 10,000,000 gives whole seconds. CInt rounds the
+        ' quotient, so grids generated within the same rounded second share a seed and their
+        ' letters; grids a second or more apart get seeds, and letters, of their own.
         mSeed = DateTime.Now.Ticks - 632196167196100000       'eat up the digits
         mSeed = CInt(mSeed / 10000000)
     End Sub

@@ -5,7 +5,9 @@ Imports Microsoft.VisualBasic
 ''' </summary>
 Public Class CompiPlayer
 #Region "Data Members"
-    Private WithEvents mTimer As New Timer
+    ' A Forms Timer ticks only through the message loop of the thread that enables it, which the
+    ' search thread does not run; this one raises Elapsed on a thread of its own.
+    Private WithEvents mTimer As New System.Timers.Timer
     Private Words() As String
     Private NumOfWords As Integer
     Private mMinWordSize As Integer = 3
@@ -132,9 +134,6 @@ Public Class CompiPlayer
                           ByVal Col As Integer, ByVal Path() As Pos, ByVal Level As Integer)
         Dim i, j As Integer
         Dim c As Char
-        ' The Timer ticks through the message loop, so without this the flag never changes during
-        ' the search.
-        Application.DoEvents()
 
         If mTheGameIsOn = False Then
             mTimer.Enabled = False
@@ -213,7 +212,7 @@ Public Class CompiPlayer
     ''' <summary>
     ''' Only sets the flag; the search sees it at its next GuessWord call.
     ''' </summary>
-    Private Sub TimerExpired(ByVal sender As Object, ByVal e As System.EventArgs) Handles mTimer.Tick
+    Private Sub TimerExpired(ByVal sender As Object, ByVal e As System.EventArgs) Handles mTimer.Elapsed
         mTheGameIsOn = False
     End Sub
 #End Region

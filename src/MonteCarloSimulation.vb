@@ -9,6 +9,7 @@ Public Class MonteCarloSimulation
 
     Private mNumOfElems As Integer
     Private mFreqArray() As Distribution
+    Private mRandom As New Random
 
     Public Sub New(ByVal FreqDistFile As String)
         Dim nCnt As Integer
@@ -47,15 +48,15 @@ Public Class MonteCarloSimulation
 
     Public WriteOnly Property [GeneratorSeed]() As Long
         Set(ByVal valSeed As Long)
-            ' Rnd(-1) before Randomize is needed for the same seed to give the same sequence
-            ' again.
-            Rnd(-1)
-            Randomize(valSeed)
+            ' Randomize keeps only part of the seed, so seeds hundreds apart gave the same draws.
+            ' A generator made from the whole seed gives every seed its own sequence, and the
+            ' same seed the same sequence again.
+            mRandom = New Random(CInt(valSeed))
         End Set
     End Property
 
     Public Function DrawOne() As String
-        Dim fRnd As Single = Rnd()
+        Dim fRnd As Double = mRandom.NextDouble()
 
         For nCnt As Integer = 1 To mNumOfElems
             ' An element is picked when the draw falls strictly inside its cumulative band. With

@@ -21,8 +21,11 @@ Public Module Helpers
         Return AppDomain.CurrentDomain.BaseDirectory
     End Function
 
+    ' A WithEvents field of the forms is a property over a field of another name.
     Public Function Field(ByVal Target As Object, ByVal Name As String) As Object
-        Return Target.GetType.GetField(Name, Flags).GetValue(Target)
+        Dim Member As FieldInfo = Target.GetType.GetField(Name, Flags)
+        If Member Is Nothing Then Return Target.GetType.GetProperty(Name, Flags).GetValue(Target)
+        Return Member.GetValue(Target)
     End Function
 
     Public Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
@@ -151,3 +154,70 @@ Public MustInherit Class ProgramTest
         Assert.EndsWith("/", AppPath)
     End Sub
 End Class
+
+''' <summary>
+''' Plays on frmMain as a player does: menu items, keys in its text boxes and the clock.
+''' </summary>
+Public Module Play
+    Public Sub Click(ByVal Main As Form, ByVal Item As String)
+        CType(Field(Main, Item), MenuItem).PerformClick()
+    End Sub
+
+    Public Sub Enter(ByVal Main As Form, ByVal Box As String, ByVal Text As String)
+        CType(Field(Main, Box), TextBox).Text = Text
+        Invoke(Main, Box & "_KeyPress", Main, New KeyPressEventArgs(Chr(13)))
+    End Sub
+
+    Public Function Label(ByVal Main As Form, ByVal Name As String) As Label
+        Return Field(Main, Name)
+    End Function
+
+    ''' <summary>
+    ''' Lets the program run until Done or the time is up.
+    ''' </summary>
+    Public Sub RunUntil(ByVal Done As Func(Of Boolean), ByVal Seconds As Integer)
+        Dim Limit As Date = Now.AddSeconds(Seconds)
+        While Not Done() AndAlso Now < Limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Sets how long a game of the grid size lasts, in the settings the form has loaded.
+    ''' </summary>
+    Public Sub SetDuration(ByVal Main As Form, ByVal Seconds As Integer)
+        For Each Node As Xml.XmlNode In CType(Field(Main, "mSettings"), Xml.XmlDocument).SelectNodes("Settings/Grid/Duration")
+            Node.InnerText = CStr(Seconds)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A word of the dictionary that traces on the grid.
+    ''' </summary>
+    Public Function WordOnGrid(ByVal Grid As BoggleGrid, ByVal Dict As Dictionary, ByVal Length As Integer) As String
+        Dim Letters As String = LettersOf(Grid)
+        For Each Word As String In IO.File.ReadLines(AppPath & "wordlist.txt")
+            If Word.Length = Length AndAlso Word.All(Function(ch) Letters.Contains(ch)) AndAlso Dict.Check(Word) Then
+                Try
+                    Grid.TraceWord(Word)
+                    Return Word
+                Catch ex As Exception
+                End Try
+            End If
+        Next
+        Return Nothing
+    End Function
+End Module
+
+Public Module Grids
+    Public Function LettersOf(ByVal Grid As BoggleGrid) As String
+        Dim Letters As String = ""
+        For r As Integer = 1 To Grid.Size
+            For c As Integer = 1 To Grid.Size
+                Letters &= Grid(r, c)
+            Next
+        Next
+        Return Letters
+    End Function
+End Module

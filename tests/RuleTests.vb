@@ -49,3 +49,47 @@ Public Class PlayerProfileTests
         Assert.Equal("Boggler", Query("SELECT UserName FROM Users").Rows(0)(0))
     End Sub
 End Class
+
+Public Class SeedTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub SameSeedGivesSameLettersAndSeedsASecondApartDiffer()
+        Dim Grid As New BoggleGrid("letters.txt", 4)
+        Grid.Generate(700000000)
+        Dim First As String = LettersOf(Grid)
+        Grid.Generate(700000001)
+        Assert.NotEqual(First, LettersOf(Grid))
+        Grid.Generate(700000000)
+        Assert.Equal(First, LettersOf(Grid))
+        Assert.Equal(700000000L, Grid.ID)
+    End Sub
+End Class
+
+Public Class ScoreTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub PointsDistributionsAndRank()
+        ResetDatabase()
+        Dim Score As New Scores(Connection(), 4)
+        Dim Ranks As New List(Of Integer)
+        AddHandler Score.HighScore, Sub(s, e) Ranks.Add(e.Row)
+        Score.MinWordLength = 3
+        Score.Reset()
+        ' A word under the minimum length is counted but never scored.
+        Score.CompiWords = {Nothing, "cat", "tree", "house", "ab"}
+        Score.PlayerWords(0, "Ann") = {Nothing, "cat", "house"}
+        Assert.Equal(1 + 2 + 3, Score.CompiPoints)
+        Assert.Equal(1 + 3, Score(0))
+        Assert.Equal({1, 1, 1}, Score.CompDist)
+        Assert.Equal({1, 0, 1}, Score.PlayerDist(0))
+        Assert.Equal(4, Score.CompNumWords)
+        Assert.Equal(1, Score.SaveScore(101))
+        ' A tie ranks below the stored score.
+        Assert.Equal(2, Score.SaveScore(102))
+        Assert.Equal({1, 2}, Ranks)
+        Dim Row As DataRow = Query("SELECT * FROM Games WHERE GameID = 101").Rows(0)
+        Assert.Equal({"Ann", "1%0%1", "1%1%1"}, {Row("Player"), Row("PlayerProfile"), Row("CompuProfile")})
+    End Sub
+End Class
