@@ -237,7 +237,7 @@ Public Class Scores
         Dim TableName As String
         If Not mConnection Is Nothing Then
             'Check to see if this qualifies as a HiScore
-            IsHiScore = IsItATopper()
+            IsHiScore = IsItATopper(GameID)
 
             Dim Selectstring As String
             Selectstring = "SELECT * FROM Games WHERE " & _
@@ -291,15 +291,16 @@ Public Class Scores
         RaiseEvent HighScore(Me, e)
     End Sub
 
-    Private Function IsItATopper() As Integer
+    Private Function IsItATopper(ByVal GameID As Long) As Integer
         'Return the rank of the current score if it is one of the best
+        'A game played again is not ranked against its own stored score
 
         Dim Rows() As DataRow
 
         ' Ties rank below stored scores. If 4 stored scores are at least this one, the rank is 5.
         ' A rank needs fewer than TopScoreLength such scores.
         Rows = mdsScores.Tables("Games").Select( _
-                     "PlayerScore >= " & PlayerPoints(0))
+                     "PlayerScore >= " & PlayerPoints(0) & " AND GameID <> " & GameID)
         If Rows.Length < TopScoreLength Then
             Return Rows.Length + 1
         Else

@@ -88,7 +88,10 @@ Public Class ScoreTests
         Assert.Equal(1, Score.SaveScore(101))
         ' A tie ranks below the stored score.
         Assert.Equal(2, Score.SaveScore(102))
-        Assert.Equal({1, 2}, Ranks)
+        ' A game played again is not ranked against its own stored score, and its row is updated.
+        Assert.Equal(2, Score.SaveScore(101))
+        Assert.Equal({1, 2, 2}, Ranks)
+        Assert.Equal(2, Query("SELECT * FROM Games").Rows.Count)
         Dim Row As DataRow = Query("SELECT * FROM Games WHERE GameID = 101").Rows(0)
         Assert.Equal({"Ann", "1%0%1", "1%1%1"}, {Row("Player"), Row("PlayerProfile"), Row("CompuProfile")})
     End Sub
