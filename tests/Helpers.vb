@@ -94,6 +94,18 @@ Public Module Helpers
         Return Shown
     End Function
 
+    ''' <summary>
+    ''' Answers an InputBox with Text, or cancels it when Text is Nothing.
+    ''' </summary>
+    Public Sub AnswerInput(ByVal Box As Form, ByVal Text As String)
+        If Text Is Nothing Then
+            Box.Close()
+            Return
+        End If
+        Box.Controls.OfType(Of TextBox).First.Text = Text
+        Box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
     Public Function NewMain() As frmMain
         Dim f As New frmMain
         f.Show()
@@ -182,6 +194,25 @@ Public Module Play
             Threading.Thread.Sleep(20)
         End While
     End Sub
+
+    ''' <summary>
+    ''' Plays a short game in which the player guesses two of the words the first computer player
+    ''' found, found while the game is paused; returns them.
+    ''' </summary>
+    Public Function PlayGameSharingTwoWords(ByVal Main As frmMain) As String()
+        SetDuration(Main, 3)
+        Click(Main, "mRun")
+        Click(Main, "mnuPause")
+        Dim Players() As CompiPlayer = Field(Main, "mCP")
+        RunUntil(Function() Players.All(Function(p) Not CType(Field(p, "mTimer"), Timers.Timer).Enabled), 10)
+        Dim Shared2() As String = Players(0).WordsGuessed.Skip(1).Take(2).ToArray
+        For Each Word As String In Shared2
+            Enter(Main, "tWord", Word)
+        Next
+        Click(Main, "mnuPause")
+        WithDialogs(Sub() RunUntil(Function() Main.Text.Contains("[Score"), 20), Sub(f) f.Close())
+        Return Shared2
+    End Function
 
     ''' <summary>
     ''' Sets how long a game of the grid size lasts, in the settings the form has loaded.

@@ -96,3 +96,27 @@ Public Class ScoreTests
         Assert.Equal({"Ann", "1%0%1", "1%1%1"}, {Row("Player"), Row("PlayerProfile"), Row("CompuProfile")})
     End Sub
 End Class
+
+Public Class WordListTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub FilterArrayKeepsWordsOfOneLengthFromSlotOne()
+        Dim List As New frmListDisplay
+        Assert.Equal({Nothing, "tree", "door"}, Invoke(List, "FilterArray", 4, New String() {Nothing, "cat", "tree", "door"}))
+        Assert.Null(Invoke(List, "FilterArray", 5, New String() {Nothing, "cat", "tree"}))
+        List.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RemoveWordRewritesTheWordFile()
+        IO.File.WriteAllLines(AppPath & "wordcopy.txt", {"cat", "dog", "cattle"})
+        Dim Dict As New Dictionary("wordcopy.txt", 6, 3)
+        Assert.True(Dict.RemoveWord("cat"))
+        Assert.False(Dict.RemoveWord("cat"))
+        Assert.Equal({"dog", "cattle"}, IO.File.ReadAllLines(AppPath & "wordcopy.txt"))
+        Dict.Refresh()
+        Assert.False(Dict.Check("cat"))
+        Assert.True(Dict.Check("cattle"))
+    End Sub
+End Class
