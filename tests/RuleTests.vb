@@ -120,3 +120,23 @@ Public Class WordListTests
         Assert.True(Dict.Check("cattle"))
     End Sub
 End Class
+
+Public Class HtmlParserTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub PathOfAndSelectSingleNodeRoundTrip()
+        OnUI(Sub()
+                 Dim Doc As New mshtml.HTMLDocument("<html><body><div>a</div><div><p>x</p><span>s</span><p>y<b>z</b></p></div></body></html>", New TextBox)
+                 Dim Parser As New HTMLparser(Doc)
+                 Dim Bold As mshtml.IHTMLElement = Parser.SelectSingleNode("DIV:2/P:2/B/")
+                 Assert.Equal("z", Bold.innerText)
+                 Assert.Equal("DIV:2/P:2/B:1/", Parser.PathOf(Bold))
+                 Assert.Same(Bold, Parser.SelectSingleNode(Parser.PathOf(Bold)))
+                 ' Without ":n" a segment means the first element of its tag.
+                 Assert.Equal("x", Parser.SelectSingleNode("DIV:2/P/").innerText)
+                 Assert.Throws(Of NodeNotFoundException)(Function() Parser.SelectSingleNode("DIV:3/"))
+                 Assert.Throws(Of NodeNotFoundException)(Function() Parser.SelectSingleNode("DIV:1/P:1/"))
+             End Sub)
+    End Sub
+End Class
