@@ -265,7 +265,7 @@ Partial Public Class frmListDisplay
         Me.lblScore.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
         Me.lblScore.Location = New System.Drawing.Point(0, 0)
         Me.lblScore.Name = "lblScore"
-        Me.lblScore.Size = New System.Drawing.Size(424, 27)
+        Me.lblScore.Size = New System.Drawing.Size(424, 32)
         Me.lblScore.TabIndex = 3
         Me.lblScore.Text = "Score : Not available"
         '
