@@ -9,10 +9,6 @@ Namespace Global.AxSHDocVw
     End Class
 
     Public Class DWebBrowserEvents2_DocumentCompleteEvent
-        Public URL As Object
-        Public Sub New(ByVal URL As Object)
-            Me.URL = URL
-        End Sub
     End Class
 
     Public Class AxWebBrowser
@@ -62,7 +58,7 @@ Namespace Global.AxSHDocVw
             mView.Text = mDocument.Text
             mView.Select(0, 0)
             RaiseEvent DownloadComplete(Me, EventArgs.Empty)
-            RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent(URL))
+            RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent)
         End Sub
 
         Public Sub [Stop]()

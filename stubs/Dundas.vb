@@ -7,27 +7,18 @@ Imports System.Drawing.Drawing2D
 Namespace Global.Dundas.Charting.WinControl
 
     Public Enum LightStyle
-        None
-        Simplistic
         Realistic
     End Enum
 
     Public Enum TickMarkStyle
         None
-        OutsideArea
-        InsideArea
-        AcrossAxis
     End Enum
 
     Public Enum LegendDocking
-        Top
-        Right
         Bottom
-        Left
     End Enum
 
     Public Enum ChartColorPalette
-        None
         Pastel
     End Enum
 
