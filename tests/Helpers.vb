@@ -201,7 +201,8 @@ Public Module Play
     ''' </summary>
     Public Function PlayGameSharingTwoWords(ByVal Main As frmMain) As String()
         SetDuration(Main, 3)
-        Click(Main, "mRun")
+        ' A grid of many words, started as High Scores replays a game.
+        Invoke(Main, "StartGame", 700000001)
         Click(Main, "mnuPause")
         Dim Players() As CompiPlayer = Field(Main, "mCP")
         RunUntil(Function() Players.All(Function(p) Not CType(Field(p, "mTimer"), Timers.Timer).Enabled), 10)
