@@ -20,7 +20,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbConnection
-        Inherits Global.System.ComponentModel.Component
 
         Private mConnectionString As String
         Private mDataSource As String
@@ -112,7 +111,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbDataAdapter
-        Inherits Global.System.ComponentModel.Component
 
         Private mSelectCommand As OleDbCommand
         Friend Inner As New SqliteDataAdapter

@@ -99,7 +99,6 @@ Namespace Global.mshtml
         Private Sub AddText(ByVal Node As HtmlNode)
             Dim Block As Boolean = Array.IndexOf(New String() {"p", "div", "br", "li", "ul", "ol", "table", "tr", _
                 "h1", "h2", "h3", "h4", "h5", "h6", "dl", "dt", "dd", "pre", "blockquote"}, Node.Name) >= 0
-            Dim Elem As HTMLElement = Nothing
             If Node.NodeType = HtmlNodeType.Text Then
                 mText.Append(HtmlEntity.DeEntitize(Node.InnerText))
                 Return
@@ -107,7 +106,7 @@ Namespace Global.mshtml
             If Node.NodeType <> HtmlNodeType.Element AndAlso Node.NodeType <> HtmlNodeType.Document Then Return
             If Node.Name = "script" OrElse Node.Name = "style" OrElse Node.Name = "head" Then Return
             If Block AndAlso mText.Length > 0 AndAlso mText(mText.Length - 1) <> vbLf Then mText.Append(vbCrLf)
-            Elem = Wrap(Node)
+            Dim Elem As HTMLElement = Wrap(Node)
             Elem.Start = mText.Length
             For Each Child As HtmlNode In Node.ChildNodes
                 AddText(Child)
