@@ -169,10 +169,8 @@ Public Class frmListDisplay
     End Sub
     Private Sub frmListDisplay_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
-        ' The form is hidden rather than closed, so the instance and its word lists stay available
-        ' to show again.
-        e.Cancel = True
-        Me.Hide()
+        ' Shown modally, the form is only hidden when it closes, so the instance and its word lists
+        ' stay available to show again.
 
     End Sub
     Private Sub BuildProfile()

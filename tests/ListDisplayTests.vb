@@ -74,11 +74,13 @@ Public Class ListDisplayTests
                              Next
                              List.Close()
                          End Sub)
+                     Assert.True(Main.Enabled)
                      ' Closing hid the window, and the next showing reuses it.
                      WithDialogs(Sub() Click(Main, "mShowCompi"), Sub(List)
                                                                       Opened.Add(List)
                                                                       List.Close()
                                                                   End Sub)
+                     Assert.True(Main.Enabled)
                      Assert.Same(Opened(0), Opened(1))
                      Main.Dispose()
                  End Sub)
