@@ -891,7 +891,8 @@ Public Class frmMain
     End Function
 
     Private Function FindRTFword() As String
-        Return rtfGuesses.SelectedText
+        ' A double-click selection takes the tab or line end after the word along.
+        Return rtfGuesses.SelectedText.Trim()
     End Function
 
     Private Sub AddWordToRTF(ByVal Word As String)

@@ -123,12 +123,15 @@ Public Class GameTests
                      Dim Messages As List(Of String) = WithDialogs(
                          Sub()
                              Click(Main, "mnuAddWord")
-                             Guesses.Text = "zorbat" & vbTab & "cat"
-                             Guesses.Select(0, 6)
+                             ' A double-click selection ends in the tab or line end after the word.
+                             Guesses.Text = "zorbat" & vbTab & "cat" & vbTab
+                             Guesses.Select(0, 7)
                              Click(Main, "mnuAddWord")
+                             Guesses.Select(7, 4)
                              Click(Main, "mnuAddWord")
                          End Sub, Sub(f) f.Close())
                      Assert.Equal({"No word could be found", "Word has been added to the dictionary", "Word already in dictionary"}, Messages)
+                     Assert.True(Main.mDict.Check("zorbat"))
                      Main.Dispose()
                  End Sub)
             Assert.EndsWith(vbLf & "zorbat" & vbCrLf, IO.File.ReadAllText(WordFile))
