@@ -683,8 +683,14 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuHiScores_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHiScores.Click
+        ShowHighScores(0)
+    End Sub
+
+    ' Shows the High Scores dialog with the rank Row selected, 0 for none, and replays the game
+    ' picked there.
+    Private Sub ShowHighScores(ByVal Row As Integer)
         Dim fScores As New frmScores(mDataConx, mSize, "Boggler")
-        Dim NewGrid() As Integer = fScores.ShowHighScores(mPlayers.ListAll, 0)
+        Dim NewGrid() As Integer = fScores.ShowHighScores(mPlayers.ListAll, Row)
         ' NewGrid(0) is the grid size and NewGrid(1) the game ID. Only a positive ID replays that
         ' grid.
         If NewGrid(1) > 0 Then
@@ -793,10 +799,8 @@ Public Class frmMain
     End Sub
 
     Private Sub mPlayerScores_HighScore(ByVal sender As Object, ByVal e As ScoresEventArgs) Handles mPlayerScores.HighScore
-        Dim fScores As frmScores
         MsgBox("Congratulations !!!" & vbCrLf & "You have a new high score")
-        fScores = New frmScores(mDataConx, mSize, "Boggler")
-        fScores.ShowHighScores(mPlayers.ListAll, e.Row)
+        ShowHighScores(e.Row)
     End Sub
 
     Private Sub ShowScore()

@@ -45,6 +45,16 @@ Public Class GameTests
                  Assert.EndsWith("[Score: 1 ( " & Math.Round(100 / Row("CompuScore")) & " % )]", Main.Text)
                  Assert.Equal({"Congratulations !!!" & vbCrLf & "You have a new high score"}, Shown)
                  Assert.Equal({0}, Ranks)
+
+                 ' Play this game again, in the dialog that the congratulation opens.
+                 WithDialogs(Sub() CType(Field(Main, "mPlayerScores"), Scores).SaveScore(Grid.ID),
+                             Sub(f)
+                                 If TypeOf f Is frmScores Then CType(Field(f, "cReplay"), Button).PerformClick() Else f.Close()
+                             End Sub)
+                 Dim Clock As Timer = Field(Main, "TimeKeeper")
+                 Assert.True(Clock.Enabled)
+                 Assert.Equal("Boggle - Boggler", Main.Text)
+                 Clock.Enabled = False
                  Main.Dispose()
              End Sub)
     End Sub
