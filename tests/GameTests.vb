@@ -46,7 +46,8 @@ Public Class GameTests
                  Assert.Equal({"Congratulations !!!" & vbCrLf & "You have a new high score"}, Shown)
                  Assert.Equal({0}, Ranks)
 
-                 ' Play this game again, in the dialog that the congratulation opens.
+                 ' Saved again, the game is a new high score once more; Play this game again, in the
+                 ' dialog that the congratulation opens, starts it anew.
                  WithDialogs(Sub() CType(Field(Main, "mPlayerScores"), Scores).SaveScore(Grid.ID),
                              Sub(f)
                                  If TypeOf f Is frmScores Then CType(Field(f, "cReplay"), Button).PerformClick() Else f.Close()
