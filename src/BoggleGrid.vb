@@ -79,7 +79,7 @@ Public Class BoggleGrid
     Public Sub Generate(Optional ByVal Seed As Integer = 0)
 
         ' The finite set is reset first so that each grid draws from the full set again.
-        If Not FL(mSize) Is Nothing Then FL(mSize).Reset()
+        If mSize <= UBound(FL) AndAlso Not FL(mSize) Is Nothing Then FL(mSize).Reset()
         ' A seed of 0 always means a fresh seed, so a grid cannot be replayed from 0. Seed is
         ' Integer while ID is Long, but GenerateSeed uses CInt, so any ID fits back in here.
         If Seed = 0 Then GenerateSeed() Else mSeed = Seed
@@ -94,7 +94,7 @@ Public Class BoggleGrid
 
         For nRow = 1 To mSize
             For nCol = 1 To mSize
-                If FL(mSize) Is Nothing Then
+                If mSize > UBound(FL) OrElse FL(mSize) Is Nothing Then
                     strLetter = MCS.DrawOne
                 Else
                     ' Keep drawing until the finite set accepts the letter.

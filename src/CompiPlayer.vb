@@ -157,12 +157,12 @@ Public Class CompiPlayer
                                 c = mGrid(j, i)
                                 If Level >= mMinWordSize Then
                                     ' A rejected letter run stays in every longer word, so nothing
-                                    ' built on it is tried.
+                                    ' built on it is tried; the other neighbours still are.
                                     If mDict.PlausibleWord(Word & c) Then
                                         CheckWord(Word & c)
                                         NumOfWordsGuessed += 1
                                     Else
-                                        Exit Sub
+                                        Continue For
                                     End If
                                 End If
                                 If Level < mMaxWordSize Then

@@ -59,6 +59,8 @@ Public Class Dictionary
         dacb = New System.Data.OleDb.OleDbCommandBuilder(daDict)
         mDataSet = New System.Data.DataSet()
         daDict.Fill(mDataSet)
+        ' The adapter opens the connection again for each Refresh.
+        mDBConnection.Close()
     End Function
     ''' <summary>
     ''' Rereads the file, replacing every in-memory row.
@@ -87,10 +89,11 @@ Public Class Dictionary
 
     End Function
     ''' <summary>
-    ''' The word goes to both the in-memory table and the file, so no Refresh is needed.
+    ''' The word goes to both the in-memory table and the file, so no Refresh is needed. A word
+    ''' already in the table is not added again, even one that Check calls implausible.
     ''' </summary>
     Public Function AddWord(ByVal Word As String) As Boolean
-        If Check(Trim$(Word)) Then
+        If mDataSet.Tables(0).Select("F1='" & Replace(Trim$(Word), "'", "''") & "'").Length > 0 Then
             Return False
         Else
             Dim FileHandle As Integer
@@ -113,8 +116,8 @@ Public Class Dictionary
         Dim ids() As System.Data.DataRow
 
         Word = Trim$(Word)
-        If Check(Word) Then
-            ids = mDataSet.Tables(0).Select("F1='" & Replace(Word, "'", "''") & "'")
+        ids = mDataSet.Tables(0).Select("F1='" & Replace(Word, "'", "''") & "'")
+        If ids.Length > 0 Then
             For Each id As System.Data.DataRow In ids
                 ' Deleted rows drop out of later Select results, matching the file rewrite below.
                 id.Delete()

@@ -55,7 +55,7 @@ Public Class FiniteDrawingSet
         Do
             ' CInt rounds, so values run 0 to NumEvents; 0 is retried because slot 0 is empty.
             PickedUp = CInt(Rnd() * NumEvents)
-        Loop While PickedUp = 0 OrElse DrawnSample(PickedUp) > DrawingSet(PickedUp).Numbers
+        Loop While PickedUp = 0 OrElse DrawnSample(PickedUp) >= DrawingSet(PickedUp).Numbers
         DrawnSample(PickedUp) += 1
         Return DrawingSet(PickedUp).Tile
     End Function
@@ -67,7 +67,7 @@ Public Class FiniteDrawingSet
         If NumEvents = 0 Then Return True
         For i = 1 To NumEvents
             If Tile = DrawingSet(i).Tile Then
-                If DrawnSample(i) <= DrawingSet(i).Numbers Then
+                If DrawnSample(i) < DrawingSet(i).Numbers Then
                     DrawnSample(i) += 1
                     Return True
                 Else

@@ -59,9 +59,10 @@ Public Class MonteCarloSimulation
         Dim fRnd As Double = mRandom.NextDouble()
 
         For nCnt As Integer = 1 To mNumOfElems
-            ' An element is picked when the draw falls strictly inside its cumulative band. With
-            ' the example above, 0.5 gives A.
-            If fRnd > mFreqArray(nCnt - 1).CummFreq And fRnd < mFreqArray(nCnt).CummFreq Then
+            ' An element is picked when the draw falls inside its cumulative band, from its lower
+            ' bound up to its upper one; the last band also takes what the rounded sums leave
+            ' above it. With the example above, 0.5 gives A.
+            If fRnd >= mFreqArray(nCnt - 1).CummFreq And (fRnd < mFreqArray(nCnt).CummFreq Or nCnt = mNumOfElems) Then
                 Return (mFreqArray(nCnt).Element)
             End If
         Next

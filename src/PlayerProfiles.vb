@@ -38,7 +38,7 @@ Public Class PlayerProfiles
             Dim strTrimmed As String = Trim(Value)
             ' An existing name is just selected. A new one is created and selected by AddNew.
             If IsUserCreated(strTrimmed) Then
-                mName = Value
+                mName = strTrimmed
             Else
                 AddNew(strTrimmed)
             End If
@@ -93,10 +93,13 @@ Public Class PlayerProfiles
             mdaPlayer.Update(mdsPlayers, "Users")
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' The rows stay, in the cache as in the database.
+            mdsPlayers.Tables("Users").RejectChanges()
+            Return False
         End Try
 
         ' When the last player is gone, a default "Boggler" profile is added so the list is never
-        ' left empty. Remove always returns True, even if the update failed.
+        ' left empty.
         If mdsPlayers.Tables(0).Rows.Count = 0 Then
             AddNew("Boggler")
         End If

@@ -272,6 +272,8 @@ Public Class Scores
                 mdaScores.Update(mdsScores, TableName)
             Catch x As Exception
                 MsgBox(x.Message)
+                ' A game that was not saved gets no rank.
+                IsHiScore = 0
             End Try
             ' This clears the dataset, dropping the "Table" lookup, and reloads the ranking so it
             ' includes the saved game.

@@ -17,9 +17,11 @@ Public Class WinMM
         If stream.CanRead Then
             Dim data As Byte() = New Byte(CInt(stream.Length)) {}
             stream.Read(data, 0, CInt(Int((stream.Length))))
-            ' SND_MEMORY treats data as an in-memory WAV image, and SND_ASYNC returns without
-            ' waiting for playback.
-            WinMM.PlaySound(data, IntPtr.Zero, WinMM.SND_ASYNC Or WinMM.SND_MEMORY)
+            stream.Close()
+            ' SND_MEMORY treats data as an in-memory WAV image. Without SND_ASYNC the call returns
+            ' when playback ends, so data stays pinned in place while it plays; callers play on a
+            ' thread of their own.
+            WinMM.PlaySound(data, IntPtr.Zero, WinMM.SND_MEMORY)
         End If
     End Function
 End Class

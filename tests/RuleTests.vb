@@ -18,6 +18,35 @@ Public Class GridTests
         Dim Path() As BoggleGrid.TilePos = Grid.TraceWord("tar")
         Assert.Equal({2, 1, 3, 1}, {Path(2).X, Path(2).Y, Path(3).X, Path(3).Y})
     End Sub
+
+    <Fact>
+    Public Sub TilesKeepToTheirCountsAndLargerGridsDrawFreely()
+        Dim Tiles() As String = {Nothing, AppPath & "tiles4.txt", AppPath & "tiles5.txt"}
+        Dim Limits As Collections.Generic.Dictionary(Of Char, Integer) = IO.File.ReadAllLines(Tiles(1)).ToDictionary(Function(l) l(0), Function(l) CInt(l.Substring(2)))
+        Dim Grid As New BoggleGrid("letters.txt", 4, Tiles)
+        For Seed As Integer = 700000001 To 700000020
+            Grid.Generate(Seed)
+            Assert.All(LettersOf(Grid).GroupBy(Function(ch) ch), Sub(g) Assert.True(g.Count <= Limits(g.Key), g.Count & " " & g.Key))
+        Next
+        Assert.Matches("^[a-z]{36}$", LettersOf(New BoggleGrid("letters.txt", 6, Tiles)))
+
+        IO.File.WriteAllLines(AppPath & "twotiles.txt", {"a,1", "b,1"})
+        Dim Finite As New FiniteDrawingSet(AppPath & "twotiles.txt")
+        For Draw As Integer = 1 To 20
+            Finite.Reset()
+            Assert.NotEqual(Finite.DrawOne, Finite.DrawOne)
+        Next
+        Finite.Reset()
+        Assert.Equal({True, False}, {Finite.CheckEvent("a"), Finite.CheckEvent("a")})
+    End Sub
+
+    <Fact>
+    Public Sub ComputerPlayerTriesTheOtherNeighboursOfARejectedRun()
+        ' From r, the q and then the x make runs of four consonants; the a after them leads on to p.
+        Dim Player As New CompiPlayer("wordlist.txt", 6, 3)
+        Player.StartPlaying(GridOf("strq", "xxax", "xxpx", "xxxx"), 5)
+        Assert.Contains("strap", Player.WordsGuessed)
+    End Sub
 End Class
 
 Public Class DictionaryTests
@@ -118,6 +147,12 @@ Public Class WordListTests
         Dict.Refresh()
         Assert.False(Dict.Check("cat"))
         Assert.True(Dict.Check("cattle"))
+        ' Four vowels in a row: Check never finds it, but it is written once and can be removed.
+        Assert.True(Dict.AddWord("queue"))
+        Assert.False(Dict.AddWord("queue"))
+        Assert.Equal({"dog", "cattle", "queue"}, IO.File.ReadAllLines(AppPath & "wordcopy.txt"))
+        Assert.True(Dict.RemoveWord("queue"))
+        Assert.Equal({"dog", "cattle"}, IO.File.ReadAllLines(AppPath & "wordcopy.txt"))
     End Sub
 End Class
 
