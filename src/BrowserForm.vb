@@ -36,7 +36,7 @@ Public Class WebBrowser
 
     Public Function ShowPage(ByVal URL As String) As Boolean
         URL = Trim(URL)
-        If Mid(URL, 1, 7) <> "http://" Then
+        If InStr(URL, "://") = 0 Then
             URL = "http://" & URL
         End If
 
@@ -129,6 +129,8 @@ Public Class WebBrowser
                 End If
             Next ul
         End With
+        ' With no entry marked as the default, the first one is used.
+        If cbURLs.SelectedItem Is Nothing Then cbURLs.SelectedIndex = 0
 
     End Sub
 
@@ -141,6 +143,10 @@ Public Class WebBrowser
 
         Dim mURL As URLs2Use
         mURL = cbURLs.SelectedItem
+        If mURL Is Nothing Then
+            MsgBox("No web dictionary in the settings")
+            Exit Sub
+        End If
         Dim sLocation As String = mURL.Prefix & Word2Lookup & mURL.Suffix
         ShowPage(sLocation)
 

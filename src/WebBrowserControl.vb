@@ -10,7 +10,7 @@ Public Class WebBrowserControl
 
     Function ShowPage(ByVal URL As String) As Boolean
         URL = Trim(URL)
-        If Mid(URL, 1, 7) <> "http://" Then
+        If InStr(URL, "://") = 0 Then
             URL = "http://" & URL
         End If
 

@@ -103,6 +103,8 @@ Public Class frmListDisplay
     End Sub
     Private Sub CalculateScores()
 
+        ' Nothing to calculate into until a Scores object has been handed to MarkItems.
+        If Me.mScore Is Nothing Then Exit Sub
         Me.mScore.Reset()
         Me.mScore.CompiWords = Me.mArray
         '** Clear player scores

@@ -139,14 +139,20 @@ Public Class frmMain
 #Region "Prepare the grid"
     Private Sub ClearGrid()
         Dim i, j As Integer
+        ' Every tile shares the two fonts CreateGrid made, so they are released with the tiles.
+        Dim LetterFont As Font = lblLetter(1, 1).Font, ScoreFont As Font = lblScore(1, 1).Font
         For i = 1 To mSize
             For j = 1 To mSize
                 Me.Controls.Remove(lblLetter(i, j))
+                lblLetter(i, j).Dispose()
                 lblLetter(i, j) = Nothing
                 Me.Controls.Remove(lblScore(i, j))
+                lblScore(i, j).Dispose()
                 lblScore(i, j) = Nothing
             Next j
         Next i
+        LetterFont.Dispose()
+        ScoreFont.Dispose()
     End Sub
     Private Sub CreateGrid()
         Dim i, j, TileWidth, TileHeight As Integer
@@ -243,6 +249,7 @@ Public Class frmMain
         mRun.Enabled = False
         tcRun.Enabled = False
         tcPause.Enabled = True
+        mnuPause.Enabled = True
         tcSetSize.Enabled = False
         rtfGuesses.Text = ""
         tWord.Enabled = True
@@ -252,6 +259,7 @@ Public Class frmMain
         mRun.Enabled = True
         tcRun.Enabled = True
         tcPause.Enabled = False
+        mnuPause.Enabled = False
         tcSetSize.Enabled = True
         tWord.Enabled = False
         tSearchText.Focus()
@@ -274,6 +282,10 @@ Public Class frmMain
 #Region "Illuminating words"
     Public Sub IlluminateWord(ByVal Word As String)
         Try
+            ' Tiles still lit by the path of an earlier word go back before its path is replaced.
+            For Each Tile As Label In lblLetter
+                If Not Tile Is Nothing Then Tile.BackColor = Color.Khaki
+            Next
             mPath = mGrid.TraceWord(Word)
             IlluminatePath(mPath)
             If mDict.Check(Word) Then
@@ -752,8 +764,7 @@ Public Class frmMain
                 ' Short guesses are never traced; they go straight to the too-small list.
                 If Len(Guess) >= mMinWordSize Then
                     Try
-                        mPath = mGrid.TraceWord(Guess)
-                        If mPath.GetLength(0) > 0 Then
+                        If mGrid.TraceWord(Guess).GetLength(0) > 0 Then
                             If mDict.Check(Guess) Then
                                 Add2Array(GoodWord, Guess)
                             Else

@@ -27,9 +27,9 @@ Public Class frmSQLquery
         If e.KeyChar = Chr(13) Then
             Dim lStartTicks As Long = Now.Ticks
             statBar.Panels(0).Text = "Query executing. Please wait ..."
-            ' Clear empties the rows but keeps the tables, so Tables(0) is the table the next Fill
-            ' loads.
-            mdsResults.Clear()
+            ' Reset drops the tables of the last query too, so Tables(0) has only the columns the
+            ' next Fill loads.
+            mdsResults.Reset()
 
             ' The adapter opens mDataConx for the Fill if it is closed. Connection must be set
             ' before the first query.

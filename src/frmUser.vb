@@ -81,7 +81,7 @@ Public Class frmUser
                 sel = i - 1
             End If
         Next
-        lvPlayers.Items.Item(sel).Selected = True
+        If lvPlayers.Items.Count > 0 Then lvPlayers.Items.Item(sel).Selected = True
         Me.Text = "Manage Players [" & currentuser & "]"
     End Sub
 

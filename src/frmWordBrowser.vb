@@ -135,7 +135,12 @@ Public Class frmWordBrowser
     Private Function DeleteWord(ByVal Word As String) As Boolean
 
         'Verwijderd 1 word uit de word list
-        Kill(mDirectory & Word)
+        Try
+            Kill(mDirectory & Word)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
         Return True
     End Function
 
@@ -161,6 +166,7 @@ Public Class frmWordBrowser
             ' Rereads the folder so both views drop the deleted word.
             LoadFilelist()
             LoadListView(True)
+            ShowRandomWord()
         End If
 
     End Sub

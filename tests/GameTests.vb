@@ -21,6 +21,9 @@ Public Class GameTests
                  Assert.Equal(2, Guesses.Lines.Count(Function(l) l.Contains(vbTab)))
                  Assert.Equal(4, CType(Field(Main, "mHumanGuess"), UniqueStringList).Length)
                  Assert.Matches("Time left: \d+ sec|Game Started", Label(Main, "lblTimeLeft").Text)
+                 ' The end of the game leaves the path of a checked word to its highlight.
+                 Enter(Main, "tSearchText", Good)
+                 Dim Lit As Object = Field(Main, "mPath")
 
                  Dim Ranks As New List(Of Integer)
                  Dim Shown As List(Of String) = WithDialogs(Sub() RunUntil(Function() Main.Text.Contains("[Score"), 20),
@@ -29,6 +32,9 @@ Public Class GameTests
                                          f.Close()
                                      End Sub)
                  Assert.StartsWith("Game Over", Label(Main, "lblTimeLeft").Text)
+                 Assert.Same(Lit, Field(Main, "mPath"))
+                 ' Pause, which would start the clock of the ended game again, is off until the next.
+                 Assert.False(CType(Field(Main, "mnuPause"), MenuItem).Enabled)
                  ' What the game-over sound's thread runs; the test runner hides a thread's failure.
                  Invoke(Main, "PlaySound")
                  Assert.Contains("Correct words [1]", Guesses.Text)
@@ -84,7 +90,9 @@ Public Class GameTests
     Public Sub GridSizeRebuildsTheGrid()
         OnUI(Sub()
                  Dim Main As frmMain = NewMain()
+                 Dim Old As Label = CType(Field(Main, "lblLetter"), Label(,))(1, 1)
                  Click(Main, "m55")
+                 Assert.True(Old.IsDisposed)
                  Dim Tiles(,) As Label = Field(Main, "lblLetter")
                  Assert.Equal(5, UBound(Tiles, 1))
                  Assert.Matches("^[A-Z]$", Tiles(5, 5).Text)

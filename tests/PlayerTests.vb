@@ -47,4 +47,16 @@ Public Class PlayerTests
             IO.File.WriteAllText(SettingsFile, Saved)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ManagePlayersShowsAnEmptyStore()
+        ResetDatabase()
+        OnUI(Sub()
+                 Dim Users As New frmUser
+                 Users.Connection = Connection()
+                 Invoke(Users, "frmUser_Load", Users, EventArgs.Empty)
+                 Assert.Equal(0, CType(Field(Users, "lvPlayers"), ListView).Items.Count)
+                 Users.Dispose()
+             End Sub)
+    End Sub
 End Class

@@ -138,6 +138,15 @@ Public Class WordListTests
     End Sub
 
     <Fact>
+    Public Sub MarkItemsWithoutScoresMarksTheCommonWords()
+        Dim List As New frmListDisplay
+        List.WordArray = {Nothing, "cat", "tree"}
+        List.MarkItems({Nothing, "tree"})
+        Assert.Equal("Viewer - 2 words  [Common - 1  (50 %)]", List.Text)
+        List.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub RemoveWordRewritesTheWordFile()
         IO.File.WriteAllLines(AppPath & "wordcopy.txt", {"cat", "dog", "cattle"})
         Dim Dict As New Dictionary("wordcopy.txt", 6, 3)
@@ -153,6 +162,19 @@ Public Class WordListTests
         Assert.Equal({"dog", "cattle", "queue"}, IO.File.ReadAllLines(AppPath & "wordcopy.txt"))
         Assert.True(Dict.RemoveWord("queue"))
         Assert.Equal({"dog", "cattle"}, IO.File.ReadAllLines(AppPath & "wordcopy.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub QueryWindowShowsOnlyTheColumnsOfTheLastQuery()
+        ResetDatabase()
+        Dim Sql As New frmSQLquery
+        Sql.Connection = Connection()
+        For Each Statement As String In {"SELECT * FROM Users", "SELECT GameID FROM Games"}
+            CType(Field(Sql, "tSQL"), TextBox).Text = Statement
+            Invoke(Sql, "tSQL_KeyPress", Sql, New KeyPressEventArgs(Chr(13)))
+        Next
+        Assert.Equal({"GameID"}, CType(Field(Sql, "mdsResults"), DataSet).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
+        Sql.Dispose()
     End Sub
 End Class
 

@@ -79,6 +79,33 @@ Public Class WebTests
     End Sub
 
     <Fact>
+    Public Sub LookUpTakesTheFirstDictionaryWithoutADefaultAndAnyScheme()
+        Dim SettingsFile As String = AppPath & "Settings.xml"
+        Dim Saved As String = IO.File.ReadAllText(SettingsFile)
+        Dim Prefix As String = Text.RegularExpressions.Regex.Match(Saved, "<WebLinkPrefix>http(.*)</WebLinkPrefix>").Groups(1).Value
+        Try
+            OnUI(Sub()
+                     IO.File.WriteAllText(SettingsFile, Saved.Replace(" Default=""Yes""", "").Replace("http:", "HTTP:"))
+                     Dim Browser As New WebBrowser(Nothing)
+                     Browser.LookupWord("cat")
+                     Assert.StartsWith("cat" & vbCrLf, Page(Browser).Text)
+                     Browser.Dispose()
+                     Dim Pane As New WebBrowserControl
+                     Pane.ShowPage("HTTP" & Prefix & "dog")
+                     Assert.StartsWith("dog" & vbCrLf, CType(Field(Pane, "brwPane"), Control).Controls(0).Text)
+                     Pane.Dispose()
+
+                     IO.File.WriteAllText(SettingsFile, Text.RegularExpressions.Regex.Replace(Saved, "<WebDictionary.*</WebDictionary>", "", Text.RegularExpressions.RegexOptions.Singleline))
+                     Browser = New WebBrowser(Nothing)
+                     Assert.Equal({"No web dictionary in the settings"}, WithDialogs(Sub() Browser.LookupWord("cat"), Sub(f) f.Close()))
+                     Browser.Dispose()
+                 End Sub)
+        Finally
+            IO.File.WriteAllText(SettingsFile, Saved)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FindPathShowsTheElementOfTheCaret()
         OnUI(Sub()
                  Dim Browser As New WebBrowser(Nothing)
@@ -146,6 +173,18 @@ Public Class WebTests
                  Assert.Equal({"Word 'beta' removed from word list"}, Messages)
                  Assert.False(IO.File.Exists(WordsDir & "beta"))
                  Assert.Equal({"alpha"}, List.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+                 ' On the Random tab a deletion shows the next word; with none left, it says so.
+                 CType(Field(Words, "tcMain"), TabControl).SelectedIndex = 0
+                 IO.File.WriteAllText(WordsDir & "gamma", "third letter")
+                 Messages = WithDialogs(Sub()
+                                            For Each Press As Integer In {1, 2, 3}
+                                                CType(Field(Words, "mnuDeleteR"), MenuItem).PerformClick()
+                                            Next
+                                        End Sub, Sub(f) f.Close())
+                 Assert.Equal(3, Messages.Count)
+                 Assert.Equal({"Word 'alpha' removed from word list", "Word 'gamma' removed from word list"}, Messages.Take(2))
+                 Assert.Empty(IO.Directory.GetFiles(WordsDir))
                  Words.Dispose()
                  Main.Dispose()
              End Sub)
