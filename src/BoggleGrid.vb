@@ -26,14 +26,14 @@ Public Class BoggleGrid
     Private mSeed As Long
 
     'gets the Seed used to generate the current state of the grid
-    Public ReadOnly Property [ID]() As Long
+    Public ReadOnly Property ID() As Long
         Get
             Return mSeed
         End Get
     End Property
 
     'Parameterised Property
-    Default Public ReadOnly Property [Letter](ByVal Row As Integer, ByVal Col As Integer) As Char
+    Default Public ReadOnly Property Letter(ByVal Row As Integer, ByVal Col As Integer) As Char
         Get
             Return mLetters(Row, Col)
         End Get

@@ -183,10 +183,10 @@ Public Class CompiPlayer
         Dim i As Integer
 
         For i = 1 To Length
-            If Path(i).Row = Row And Path(i).Col = Col Then Return (False)
+            If Path(i).Row = Row And Path(i).Col = Col Then Return False
         Next
         'if program reached here, so the position is not on the path yet.
-        Return (True)
+        Return True
     End Function
     ''' <summary>
     ''' Duplicates are kept here; WordsGuessed removes them.

@@ -46,7 +46,7 @@ Public Class MonteCarloSimulation
         FileClose(fFree)
     End Sub
 
-    Public WriteOnly Property [GeneratorSeed]() As Long
+    Public WriteOnly Property GeneratorSeed() As Long
         Set(ByVal valSeed As Long)
             ' Randomize keeps only part of the seed, so seeds hundreds apart gave the same draws.
             ' A generator made from the whole seed gives every seed its own sequence, and the
@@ -63,7 +63,7 @@ Public Class MonteCarloSimulation
             ' bound up to its upper one; the last band also takes what the rounded sums leave
             ' above it. With the example above, 0.5 gives A.
             If fRnd >= mFreqArray(nCnt - 1).CummFreq And (fRnd < mFreqArray(nCnt).CummFreq Or nCnt = mNumOfElems) Then
-                Return (mFreqArray(nCnt).Element)
+                Return mFreqArray(nCnt).Element
             End If
         Next
     End Function
