@@ -10,13 +10,13 @@ Public Class WinMM
 
     Public Shared Function PlayWavResource(ByVal wav As String)
         Dim assembly As String
-        assembly = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name.ToString
+        assembly = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
         ' The resource name is the assembly name, a dot, then wav; for example "App" and
         ' "click.wav" give "App.click.wav".
         Dim stream As Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(assembly & "." + wav)
         If stream.CanRead Then
             Dim data As Byte() = New Byte(CInt(stream.Length)) {}
-            stream.Read(data, 0, CInt(Int((stream.Length))))
+            stream.Read(data, 0, CInt(stream.Length))
             stream.Close()
             ' SND_MEMORY treats data as an in-memory WAV image. Without SND_ASYNC the call returns
             ' when playback ends, so data stays pinned in place while it plays; callers play on a

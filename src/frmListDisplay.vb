@@ -98,7 +98,7 @@ Public Class frmListDisplay
 
         ' The suffix is appended to the title RenderArray just set, so repeated filtering does not
         ' stack it.
-        Me.Text = Me.Text & "  [Common - " & CStr(mCount) & "  (" & CStr(CInt((100 * mCount / Me.mArrayLength))) & " %)]"
+        Me.Text = Me.Text & "  [Common - " & CStr(mCount) & "  (" & CStr(CInt(100 * mCount / Me.mArrayLength)) & " %)]"
 
     End Sub
     Private Sub CalculateScores()
@@ -183,12 +183,12 @@ Public Class frmListDisplay
         If Me.mArray Is Nothing Then Exit Sub
         For i = 3 To 9
             Me.mProfile(i - 2).Length = i
-            Me.mProfile(i - 2).Compi = CInt(UBound(FilterArray(i, Me.mArray)))
+            Me.mProfile(i - 2).Compi = UBound(FilterArray(i, Me.mArray))
         Next
         If Me.mCommArray Is Nothing Then Exit Sub
 
         For i = 3 To 9
-            Me.mProfile(i - 2).Human = CInt(UBound(FilterArray(i, Me.mCommArray)))
+            Me.mProfile(i - 2).Human = UBound(FilterArray(i, Me.mCommArray))
         Next
 
     End Sub

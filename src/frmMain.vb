@@ -618,7 +618,7 @@ Public Class frmMain
         Try
             ' TimeLeft is worked out from mGameLength on every tick, so extra time takes effect on
             ' the next tick. A missing ExtraTime node leaves the length unchanged.
-            mGameLength += CInt(mSettings.SelectSingleNode("Settings/Grid[Size='" & Trim(mSize) & "']/ExtraTime").InnerText)
+            mGameLength += CInt(mSettings.SelectSingleNode("Settings/Grid[Size='" & mSize & "']/ExtraTime").InnerText)
         Catch ex As Exception
 
         End Try
