@@ -118,7 +118,6 @@ Public Class PlayerProfiles
             strPlayers(nCnt) = CStr(drUser("UserName"))
             nCnt += 1
         Next
-        dtUsers = Nothing
         Return strPlayers
     End Function
 

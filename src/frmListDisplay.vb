@@ -30,7 +30,6 @@ Public Class frmListDisplay
     End Property
     Private Sub RenderArray(ByVal Array2Show As String(), Optional ByVal LettSequence As String = "", Optional ByVal MinLenght As Integer = 3)
         Dim i As Integer
-        Dim mItem As ListViewItem
 
         Me.lvDisplay.Items.Clear()
         ' MarkItems divides by this count, so MarkItems must run after RenderArray on the same
@@ -45,7 +44,7 @@ Public Class frmListDisplay
         For i = 1 To UBound(Array2Show)
             If InStr(Array2Show(i), LettSequence) > 0 Then
                 Me.mArrayLength += 1
-                mItem = Me.lvDisplay.Items.Add(Array2Show(i))
+                Me.lvDisplay.Items.Add(Array2Show(i))
             End If
         Next
 

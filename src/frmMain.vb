@@ -221,10 +221,9 @@ Public Class frmMain
         SetGridVisible(Not mPaused)
     End Sub
     Private Sub DisplayGrid()
-        Dim i, j, FontSize As Integer
+        Dim i, j As Integer
 
         mSize = mGrid.Size
-        FontSize = lblLetter(1, 1).Font.Size
         For i = 1 To mSize
             For j = 1 To mSize
                 lblLetter(i, j).Text = mGrid.ViewTile(i, j)
@@ -342,16 +341,15 @@ Public Class frmMain
     Public Function CalcIncidence(ByVal Array2Profile() As String) As Boolean
         Dim Word As String
         Dim Path() As BoggleGrid.TilePos
-        Dim i, j, xx, x, y As Integer
+        Dim i, j, x, y As Integer
 
         ReDim mIncidenceScores(mSize, mSize)
         For i = 1 To UBound(Array2Profile)
             Word = Array2Profile(i)
             Path = mGrid.TraceWord(Word)
             For j = 1 To UBound(Path)
-                xx = j
-                x = Path(xx).X
-                y = Path(xx).Y
+                x = Path(j).X
+                y = Path(j).Y
                 mIncidenceScores(x, y) += 1
             Next j
         Next i
@@ -479,14 +477,11 @@ Public Class frmMain
 #Region "EXTRESOURCES"
     Private Sub ShowSQLwindow()
         Dim fSQL As New frmSQLquery
-        Dim cx As New OleDb.OleDbConnection
-        ' cx refers to mDataConx, so closing it closes the shared connection.
-        cx = mDataConx
-        fSQL.Connection = cx
-        fSQL.Text = cx.DataSource
+        ' The query window works on the shared connection, which is closed when it is done.
+        fSQL.Connection = mDataConx
+        fSQL.Text = mDataConx.DataSource
         fSQL.ShowDialog()
-        cx.Close()
-        cx = Nothing
+        mDataConx.Close()
     End Sub
 #End Region
 
@@ -578,9 +573,7 @@ Public Class frmMain
 
 #Region "Grid Search textbox"
     Private Sub tSearchText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tSearchText.KeyPress
-        Dim KeyAscii As Char
-        KeyAscii = e.KeyChar
-        Select Case KeyAscii
+        Select Case e.KeyChar
             Case Chr(13)
                 ' At least two characters are needed before tracing.
                 If Len(Trim(tSearchText.Text)) < 2 Then Exit Sub
@@ -609,7 +602,6 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuBrowseWords_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBrowseWords.Click
-        Dim AppPath As String = System.AppDomain.CurrentDomain.BaseDirectory
         Dim fWordBrowser As New frmWordBrowser("")
         fWordBrowser.Show()
     End Sub
@@ -625,7 +617,6 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuManagePlayers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuManagePlayers.Click
-        Dim cx As New OleDb.OleDbConnection
         Dim fUser As New frmUser
         fUser.Connection = mDataConx
         mPlayers = fUser(mPlayers.SelectedPlayer)
@@ -640,9 +631,7 @@ Public Class frmMain
     End Sub
 
     Private Sub tDictLookup_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tDictLookup.KeyPress
-        Dim KeyAscii As Char
-        KeyAscii = e.KeyChar
-        Select Case KeyAscii
+        Select Case e.KeyChar
             Case Chr(13)
                 lblTimeLeft.Text = "Please wait..."
                 If Len(Trim(tDictLookup.Text)) = 0 Then Exit Sub
