@@ -103,7 +103,7 @@ Public Class WebBrowser
         ' KeyPreview is set in the designer, so the form sees Esc even when a child control has
         ' focus.
         Select Case Asc(e.KeyChar)
-            Case 27
+            Case Keys.Escape
                 'Esc key pressed
                 Me.Close()
         End Select

@@ -574,7 +574,7 @@ Public Class frmMain
 #Region "Grid Search textbox"
     Private Sub tSearchText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tSearchText.KeyPress
         Select Case e.KeyChar
-            Case Chr(13)
+            Case Chr(Keys.Enter)
                 ' At least two characters are needed before tracing.
                 If Len(Trim(tSearchText.Text)) < 2 Then Exit Sub
                 IlluminateWord(Trim(tSearchText.Text))
@@ -586,7 +586,7 @@ Public Class frmMain
 
 #Region "Word entry textbox"
     Private Sub tWord_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tWord.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             ' Guesses are trimmed and lower-cased before they are stored.
             AddWordToRTF(Trim(tWord.Text).ToLower)
             tWord.Text = ""
@@ -632,7 +632,7 @@ Public Class frmMain
 
     Private Sub tDictLookup_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tDictLookup.KeyPress
         Select Case e.KeyChar
-            Case Chr(13)
+            Case Chr(Keys.Enter)
                 lblTimeLeft.Text = "Please wait..."
                 If Len(Trim(tDictLookup.Text)) = 0 Then Exit Sub
                 Try

@@ -14,7 +14,7 @@ Public Class frmPathFinder
 
   Private Sub frmPathFinder_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                                                                                 Handles MyBase.KeyPress
-    ' Character 27 is Escape, so pressing Escape closes the popup.
-    If e.KeyChar = ChrW(27) Then Close()
+    ' Pressing Escape closes the popup.
+    If e.KeyChar = Chr(Keys.Escape) Then Close()
   End Sub
 End Class

@@ -24,7 +24,7 @@ Public Class frmSQLquery
     Private Sub tSQL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tSQL.KeyPress
         ' Only Enter runs the query. Other keys go on into the multiline box, so the statement can
         ' span several lines.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             Dim lStartTicks As Long = Now.Ticks
             statBar.Panels(0).Text = "Query executing. Please wait ..."
             ' Reset drops the tables of the last query too, so Tables(0) has only the columns the

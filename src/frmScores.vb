@@ -158,7 +158,7 @@ Public Class frmScores
   Private Sub frmScores_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                                                          Handles MyBase.KeyPress
 
-    If e.KeyChar = ChrW(27) Then Close()
+    If e.KeyChar = Chr(Keys.Escape) Then Close()
 
   End Sub
 
