@@ -163,7 +163,7 @@ Public Class frmListDisplay
         End With
 
     End Sub
-    Private Sub fBrowser_DownloadComplete() Handles fBrowser.NavigateComplete
+    Private Sub fBrowser_NavigateComplete() Handles fBrowser.NavigateComplete
         Me.statPanel.Text = "See Browser window for word meaning."
         ' This restores the wait cursor set when an item was activated.
         lvDisplay.Cursor = Cursors.Default

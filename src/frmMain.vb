@@ -492,7 +492,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub Calibrator()
         Dim i, j As Integer
-        Dim xx As Double
+        Dim StartTime As Double
         FileOpen(22, "C:\Documents and Settings\tallarex\My Documents\Visual Studio Projects\Boggle\PerfTest.txt", OpenMode.Output)
         PrintLine(22, CStr(Now()))
         For i = 4 To 5
@@ -510,9 +510,9 @@ Public Class frmMain
                         mGrid.Generate()
                         mCP(0).MinWordSize = j
                         mCP(0).MaxWordSize = k
-                        xx = DateAndTime.Timer
+                        StartTime = DateAndTime.Timer
                         StartCompiPlayer()
-                        PrintLine(22, CStr(DateAndTime.Timer - xx))
+                        PrintLine(22, CStr(DateAndTime.Timer - StartTime))
                     Next x
                 Next k
             Next j
