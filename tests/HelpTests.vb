@@ -17,6 +17,8 @@ Public Class HelpTests
              End Sub)
         RunUntil(Function() IO.File.Exists(Record) AndAlso IO.File.ReadAllLines(Record).Length = 2, 10)
         Dim Lines() As String = IO.File.ReadAllLines(Record)
+        ' Both viewers run at once and may write in either order; the file alone sorts first.
+        Array.Sort(Lines, StringComparer.Ordinal)
         Assert.Equal(AppPath & "Boggle.chm", Lines(0).Trim)
         Assert.Contains(AppPath & "Boggle.chm", Lines(1))
         Assert.Contains("bogg0003.htm", Lines(1))
